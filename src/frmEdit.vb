@@ -513,7 +513,7 @@ Public Class frmEdit
         Select Case ws.FTPS
             Case clsWebsite.FTPprotocol.FTP 'FTP
                 Try
-                    Dim ftpuri = "ftp:\\" & ws.FTPhost & ws.DestRootPath & "\backup.php"
+                    Dim ftpuri = "ftp://" & ws.FTPhost & ws.DestRootPath & "\backup.php"
                     Dim request As FtpWebRequest = DirectCast(WebRequest.Create(ftpuri), FtpWebRequest)
                     request.Credentials = New NetworkCredential(ws.FTPuser, ws.FTPpass)
                     request.Method = WebRequestMethods.Ftp.UploadFile
@@ -583,7 +583,7 @@ Public Class frmEdit
     End Function
     Private Function BackupFileExist(ByVal ws As clsWebsite) As Long
         Try
-            Dim ftpuri = "ftp:\\" & ws.FTPhost & ws.DestRootPath & "\backup.php"
+            Dim ftpuri = "ftp://" & ws.FTPhost & ws.DestRootPath & "\backup.php"
             Dim request As FtpWebRequest = DirectCast(WebRequest.Create(ftpuri), FtpWebRequest)
             request.Credentials = New NetworkCredential(ws.FTPuser, ws.FTPpass)
             request.Method = WebRequestMethods.Ftp.GetFileSize

@@ -390,7 +390,7 @@ Public Class frmMain
                     Case clsWebsite.FTPprotocol.FTP
                         'create FTP connection via System.Net.FtpWebRequest 
 
-                        Dim request As Net.FtpWebRequest = Net.WebRequest.Create("ftp:\\" & ws.FTPhost & ws.DestRootPath & Src)
+                        Dim request As Net.FtpWebRequest = Net.WebRequest.Create("ftp://" & ws.FTPhost & ws.DestRootPath & Src)
                         'set login information
                         request.Credentials = New Net.NetworkCredential(ws.FTPuser, ws.FTPpass)
                         request.KeepAlive = False
@@ -489,7 +489,7 @@ Public Class frmMain
 #Region "FTP"
                 Case clsWebsite.FTPprotocol.FTP
                     ' create FTP connection via System.Net.FtpWebRequest 
-                    Dim request As Net.FtpWebRequest = Net.WebRequest.Create("ftp:\\" & ws.FTPhost & ws.DestRootPath & ws.DestPathOnline)
+                    Dim request As Net.FtpWebRequest = Net.WebRequest.Create("ftp://" & ws.FTPhost & ws.DestRootPath & ws.DestPathOnline)
                     ' set login information
                     request.Credentials = New Net.NetworkCredential(ws.FTPuser, ws.FTPpass)
                     ' set file transfer mode

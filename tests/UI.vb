@@ -1,0 +1,84 @@
+Imports System.Reflection
+Imports WeBup
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Drives the program's windows as a user would: shows them, pumps their messages, answers their dialogs.
+''' </summary>
+Friend Module UI
+
+    ''' <summary>Caption of the last dialog answered</summary>
+    Friend LastCaption As String
+
+    ''' <summary>Starts with a new per-user database (the program creates it on its first start)</summary>
+    Friend Function NewDatabase() As clsSQLiteData
+        Dim dataFolder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "WeBup")
+        If IO.Directory.Exists(dataFolder) Then IO.Directory.Delete(dataFolder, True)
+        Return New clsSQLiteData()
+    End Function
+
+    ''' <summary>Pumps the window messages until the condition holds or the time runs out</summary>
+    Friend Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 20) As Boolean
+        Dim until = Date.Now.AddSeconds(seconds)
+        Do
+            Application.DoEvents()
+            If condition() Then Return True
+            Threading.Thread.Sleep(20)
+        Loop While Date.Now < until
+        Return condition()
+    End Function
+
+    ''' <summary>Raises a control's event (OnLeave, OnKeyUp, OnDoubleClick ...) as the user's action does</summary>
+    Friend Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, New Type() {e.GetType()}, Nothing).Invoke(target, New Object() {e})
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next dialogs that open, in order: a word such as "Yes" or "OK" presses that button,
+    ''' any other text is typed into the dialog's text box and confirmed.
+    ''' </summary>
+    Friend Sub Answer(ByVal ParamArray replies As String())
+        Dim known As New List(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim pending As New Queue(Of String)(replies)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   Dim dialog = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) Not known.Contains(f) AndAlso f.Visible)
+                                   If dialog Is Nothing Then Return
+                                   known.Add(dialog)
+                                   LastCaption = dialog.Text
+                                   Dim reply = pending.Dequeue()
+                                   If pending.Count = 0 Then timer.Stop()
+                                   Dim buttons = Controls(dialog).OfType(Of Button).ToList()
+                                   Dim button = buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = reply)
+                                   If button Is Nothing Then
+                                       For Each box In Controls(dialog).OfType(Of TextBox)
+                                           box.Text = reply
+                                       Next
+                                       button = buttons.First(Function(b) b.Text.Replace("&", "") = "OK")
+                                   End If
+                                   button.PerformClick()
+                               End Sub
+        timer.Start()
+    End Sub
+
+    Private Function Controls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Controls(c)))
+    End Function
+
+    ''' <summary>Adds a website row as the edit screen's fields would save it</summary>
+    Friend Function AddWebsite(ByVal db As clsSQLiteData, ByVal name As String, Optional ByVal url As String = "127.0.0.1", Optional ByVal active As String = "1", Optional ByVal groupID As String = "0") As String
+        Dim values As New Dictionary(Of String, String) From {{"Name", name}, {"URL", url}, {"Active", active}, {"GroupID", groupID}}
+        db.Insert("Website_list", values)
+        Return db.ExecuteScalar("SELECT ID FROM Website_list WHERE Name='" & name & "'")
+    End Function
+
+    ''' <summary>Starts the main window as the program does</summary>
+    Friend Function StartMain() As frmMain
+        Dim main As New frmMain()
+        main.Show()
+        WaitFor(Function() main.Visible)
+        Return main
+    End Function
+
+End Module
