@@ -8,8 +8,8 @@ Imports WeBup
 ''' </summary>
 Friend Module UI
 
-    ''' <summary>Caption of the last dialog answered</summary>
-    Friend LastCaption As String
+    ''' <summary>Caption and message of the last dialog answered</summary>
+    Friend LastCaption, LastMessage As String
 
     ''' <summary>Starts with a new per-user database (the program creates it on its first start)</summary>
     Friend Function NewDatabase() As clsSQLiteData
@@ -34,35 +34,44 @@ Friend Module UI
         target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, New Type() {e.GetType()}, Nothing).Invoke(target, New Object() {e})
     End Sub
 
-    ''' <summary>
-    ''' Answers the next dialogs that open, in order: a word such as "Yes" or "OK" presses that button,
-    ''' any other text is typed into the dialog's text box and confirmed.
-    ''' </summary>
-    Friend Sub Answer(ByVal ParamArray replies As String())
+    ''' <summary>Runs each action, in order, on the next dialog that opens</summary>
+    Friend Sub OnDialogs(ByVal ParamArray actions As Action(Of Form)())
         Dim known As New List(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim pending As New Queue(Of String)(replies)
+        Dim pending As New Queue(Of Action(Of Form))(actions)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    Dim dialog = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) Not known.Contains(f) AndAlso f.Visible)
                                    If dialog Is Nothing Then Return
                                    known.Add(dialog)
-                                   LastCaption = dialog.Text
-                                   Dim reply = pending.Dequeue()
-                                   If pending.Count = 0 Then timer.Stop()
-                                   Dim buttons = Controls(dialog).OfType(Of Button).ToList()
-                                   Dim button = buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = reply)
-                                   If button Is Nothing Then
-                                       For Each box In Controls(dialog).OfType(Of TextBox)
-                                           box.Text = reply
-                                       Next
-                                       button = buttons.First(Function(b) b.Text.Replace("&", "") = "OK")
-                                   End If
-                                   button.PerformClick()
+                                   If pending.Count = 1 Then timer.Stop()
+                                   pending.Dequeue()(dialog)
                                End Sub
         timer.Start()
     End Sub
 
-    Private Function Controls(ByVal parent As Control) As IEnumerable(Of Control)
+    ''' <summary>
+    ''' Answers the next dialogs that open, in order: a word such as "Yes" or "OK" presses that button,
+    ''' any other text is typed into the dialog's text box (or file name) and confirmed.
+    ''' </summary>
+    Friend Sub Answer(ByVal ParamArray replies As String())
+        OnDialogs(replies.Select(Function(reply) New Action(Of Form)(Sub(dialog) Respond(dialog, reply))).ToArray())
+    End Sub
+
+    Private Sub Respond(ByVal dialog As Form, ByVal reply As String)
+        LastCaption = dialog.Text
+        Dim message = dialog.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+        LastMessage = If(message Is Nothing, Nothing, CStr(message.GetValue(dialog)))
+        Dim button = Controls(dialog).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = reply)
+        If button Is Nothing Then
+            For Each box In Controls(dialog).Where(Function(c) TypeOf c Is TextBox OrElse (c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown))
+                box.Text = reply
+            Next
+            button = If(TryCast(dialog.AcceptButton, Button), Controls(dialog).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "OK"))
+        End If
+        button.PerformClick()
+    End Sub
+
+    Friend Function Controls(ByVal parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Controls(c)))
     End Function
 
@@ -71,6 +80,14 @@ Friend Module UI
         Dim values As New Dictionary(Of String, String) From {{"Name", name}, {"URL", url}, {"Active", active}, {"GroupID", groupID}}
         db.Insert("Website_list", values)
         Return db.ExecuteScalar("SELECT ID FROM Website_list WHERE Name='" & name & "'")
+    End Function
+
+    ''' <summary>Opens the edit screen as the main window's "edit list" does</summary>
+    Friend Function StartEdit(Optional ByVal website As String = "") As frmEdit
+        Dim edit As New frmEdit(website)
+        edit.Show()
+        WaitFor(Function() edit.Visible)
+        Return edit
     End Function
 
     ''' <summary>Starts the main window as the program does</summary>

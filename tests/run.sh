@@ -20,9 +20,10 @@ trap cleanup EXIT
 dotnet build tests/WeBup.Tests.vbproj -o "$WORK/bin" -nologo -v q || exit 1
 dotnet build stubs/AutoUpdate/AutoUpdate.vbproj -o "$WORK/autoupdate" -nologo -v q || exit 1
 
-# display
+# display, with a window manager (minimising needs one)
 Xvfb :7 -screen 0 1280x1024x24 >/dev/null 2>&1 & pids+=($!)
 export DISPLAY=:7
+sleep 1; openbox >/dev/null 2>&1 & pids+=($!)
 
 # the web sites: one folder, served over HTTP (PHP), FTP/FTPS and SFTP with one login
 id webup >/dev/null 2>&1 || useradd -M -d / -s /bin/bash webup
