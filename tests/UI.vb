@@ -44,7 +44,12 @@ Friend Module UI
                                    If dialog Is Nothing Then Return
                                    known.Add(dialog)
                                    If pending.Count = 1 Then timer.Stop()
-                                   pending.Dequeue()(dialog)
+                                   Try
+                                       pending.Dequeue()(dialog)
+                                   Catch ex As Exception
+                                       Console.WriteLine("dialog "" & dialog.Text & "": " & ex.ToString())
+                                       dialog.Close()
+                                   End Try
                                End Sub
         timer.Start()
     End Sub
