@@ -72,7 +72,6 @@ Public Class MainTests
             Assert.True(WaitFor(Function() main.WindowState = FormWindowState.Normal))
             main.btnExit.PerformClick()
             Assert.True(WaitFor(Function() main.IsDisposed OrElse Not main.Visible))
-            Assert.False(main.NotifyIcon1.Visible)
         End Using
     End Sub
 

@@ -126,4 +126,56 @@ Public Class RemoteTests
         Assert.Equal("sql", IO.File.ReadAllText(IO.Path.Combine({local}.Concat(expected.Item2).ToArray())))
     End Sub
 
+    <Fact>
+    Public Sub Backup_ArchivesFoldersAndDumpsDatabases_WrongDatabasePasswordNotDone()
+        Dim roots = {NewSite("shop", clsWebsite.FTPprotocol.FTP), NewSite("blog", clsWebsite.FTPprotocol.SFTP), NewSite("broken", clsWebsite.FTPprotocol.FTP, "wrong")}
+        For Each name In {"shop", "blog", "broken"}
+            Assert.Equal("Backup file creation succeed.", Upload(name))
+        Next
+        Assert.Equal({"done", "done", "not done"}, Run(Function(main) main.btnBackup, 2))
+        For Each root In roots.Take(2)
+            Dim archive = New Ionic.Zip.ZipFile(IO.Path.Combine(root, "backup", "backup_file.zip"))
+            Assert.Equal({"docs/", "docs/old/", "docs/readme.txt"}, archive.EntryFileNames.OrderBy(Function(n) n))
+            Dim dump = IO.File.ReadAllText(IO.Path.Combine(root, "backup", "webup_site.sql"))
+            Assert.Contains("CREATE TABLE `pages`", dump)
+            Assert.Contains("(1,'home')", dump)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub BackupAndDownload_BringsTheNewBackupToTheLocalFolder()
+        If IO.Directory.Exists(local) Then IO.Directory.Delete(local, True)
+        NewSite("shop", clsWebsite.FTPprotocol.FTPS)
+        db.Update("Settings", New Dictionary(Of String, String) From {{"local_backup_path", local}}, "id=1")
+        Upload("shop")
+        Using main = StartMain()
+            main.btnSelectAll.PerformClick()
+            main.btnBackupDownload.PerformClick()
+            Assert.True(WaitFor(Function() main.lvwWebsites.Items(0).SubItems(3).Text = "done" AndAlso main.btnExit.Visible, 60))
+            Assert.Equal("done", main.lvwWebsites.Items(0).SubItems(2).Text)
+        End Using
+        Dim folder = IO.Path.Combine(local, "shop", Date.Now.ToString("yyyy-MM-dd"))
+        Assert.Equal({"backup_file.zip", "webup_site.sql"}, IO.Directory.GetFiles(folder).Select(Function(f) IO.Path.GetFileName(f)).OrderBy(Function(n) n))
+    End Sub
+
+    <Fact>
+    Public Sub Cancel_StopsARunningFtpDownload()
+        If IO.Directory.Exists(local) Then IO.Directory.Delete(local, True)
+        Dim root = NewSite("big", clsWebsite.FTPprotocol.FTP)
+        Using big = IO.File.Create(IO.Path.Combine(root, "backup", "big.bin"))
+            big.SetLength(4L * 1024 * 1024 * 1024)
+        End Using
+        db.Update("Settings", New Dictionary(Of String, String) From {{"local_backup_path", local}}, "id=1")
+        Dim localFile = IO.Path.Combine(local, "big", Date.Now.ToString("yyyy-MM-dd"), "big.bin")
+        Using main = StartMain()
+            main.btnSelectAll.PerformClick()
+            main.btnDownload.PerformClick()
+            Assert.True(WaitFor(Function() IO.File.Exists(localFile) AndAlso New IO.FileInfo(localFile).Length > 0))
+            main.btnCancel.PerformClick()
+            Assert.True(WaitFor(Function() main.tsStatus.Text = "Operation canceled!" AndAlso main.btnExit.Visible))
+            Assert.Equal("not done", main.lvwWebsites.Items(0).SubItems(3).Text)
+        End Using
+        Assert.True(New IO.FileInfo(localFile).Length < 4L * 1024 * 1024 * 1024)
+    End Sub
+
 End Class

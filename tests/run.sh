@@ -46,14 +46,15 @@ cp -r stubs/site "$WORK/site" && cp "$WORK/autoupdate/AutoUpdate.exe" "$WORK/sit
 /usr/bin/python3 -m http.server 80 --bind 127.0.0.1 --directory "$WORK/site" >/dev/null 2>&1 & pids+=($!)
 echo '127.0.0.1 www.vendor-site.example' >> /etc/hosts
 
-RUNNER=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
+# the test runner beside the tests, so that the program's folder (Application.StartupPath) is theirs
+cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/* "$WORK/bin/"
 # the tests' own user folder, trusting the FTPS server's certificate
 export HOME="$WORK/home" WEBUP_WWW="$WORK/www" WEBUP_SITE="$WORK/site"
 mkdir -p "$HOME" && cert-sync --quiet --user "$WORK/ftp.pem"
 sleep 2
 
 cd "$WORK/bin"
-mono "$RUNNER" WeBup.Tests.dll -noshadow "$@" | tee "$WORK/xunit.log"
+mono xunit.console.exe WeBup.Tests.dll -noshadow "$@" | tee "$WORK/xunit.log"
 rc=${PIPESTATUS[0]}
 awk -F'[:,] *' '/Total:/ {print $2 - $4 - $6 " passed, " $4 + $6 " failed"}' "$WORK/xunit.log"
 exit $rc
