@@ -32,6 +32,7 @@ mkdir -p "$WORK/www" && chmod 777 "$WORK/www"
 php -S 127.0.0.1:8080 -t "$WORK/www" >"$WORK/php.log" 2>&1 & pids+=($!)
 openssl req -x509 -newkey rsa:2048 -nodes -days 2 -subj /CN=127.0.0.1 -addext subjectAltName=IP:127.0.0.1 \
     -keyout "$WORK/ftp.key" -out "$WORK/ftp.pem" 2>/dev/null
+service vsftpd stop >/dev/null 2>&1 # a packaged vsftpd on port 21 would stand in the way
 mkdir -p /var/run/vsftpd/empty
 vsftpd "$ROOT/tests/vsftpd.conf" -orsa_cert_file="$WORK/ftp.pem" -orsa_private_key_file="$WORK/ftp.key" & pids+=($!)
 mkdir -p /run/sshd && ssh-keygen -A >/dev/null
