@@ -7,9 +7,9 @@ Module modExLogger
         Dim sLine As String = Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & sSource & " [" & oErr.Number & "] " & ex.Message
         Console.WriteLine(sLine)
         Try
-            Dim strDefaultDataPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\" & Reflection.Assembly.GetExecutingAssembly().GetName().Name
+            Dim strDefaultDataPath As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), Reflection.Assembly.GetExecutingAssembly().GetName().Name)
             IO.Directory.CreateDirectory(strDefaultDataPath)
-            IO.File.AppendAllText(strDefaultDataPath & "\error.log", sLine & vbCrLf)
+            IO.File.AppendAllText(IO.Path.Combine(strDefaultDataPath, "error.log"), sLine & vbCrLf)
         Catch
             ' logging must never break the caller
         End Try

@@ -95,7 +95,7 @@ Public Class EditTests
             edit.lstDatabase.SelectedIndex = 0
             edit.txtDBhost.Text = "localhost"
             Raise(edit.txtDBhost, "OnLeave", EventArgs.Empty)
-            Assert.Equal("localhost", db.ExecuteScalar("SELECT db_host FROM DB_list WHERE db_name='shopdb'"))
+            Assert.Equal("localhost", db.ExecuteScalar("SELECT db_host FROM DB_list"))
             Assert.Equal("0", db.ExecuteScalar("SELECT Active FROM DB_list"))
             Answer("Yes")
             edit.btnDatabaseDelete.PerformClick()
@@ -113,7 +113,7 @@ Public Class EditTests
                 Raise(edit.txtFilesystemPath, "OnKeyUp", New KeyEventArgs(Keys.Enter))
             Next
             Assert.Equal({"public", "images", "docs"}, Items(edit.lstFileSystem))
-            Assert.Equal("1", db.ExecuteScalar("SELECT Active FROM FS_list WHERE FS_path='public'"))
+            Assert.Equal("1", db.ExecuteScalar("SELECT Active FROM FS_list"))
             edit.lstFileSystem.ClearSelected()
             edit.lstFileSystem.SelectedIndex = 1
             edit.txtFilesystemPath.Text = "pictures"

@@ -23,8 +23,8 @@ Public Class MainTests
     Public Sub Groups_FilterTheList_AllFirst()
         db.Insert("[Group]", New Dictionary(Of String, String) From {{"Name", "blue"}})
         db.Insert("[Group]", New Dictionary(Of String, String) From {{"Name", "red"}})
-        AddWebsite(db, "sky", groupID:=db.ExecuteScalar("SELECT ID FROM [Group] WHERE Name='blue'"))
-        AddWebsite(db, "rose", groupID:=db.ExecuteScalar("SELECT ID FROM [Group] WHERE Name='red'"))
+        AddWebsite(db, "sky", groupID:=db.ExecuteScalar("SELECT MIN(ID) FROM [Group]"))
+        AddWebsite(db, "rose", groupID:=db.ExecuteScalar("SELECT MAX(ID) FROM [Group]"))
         AddWebsite(db, "plain")
         Using main = StartMain()
             Assert.Equal({"* ALL *", "blue", "red"}, main.cboGroups.Items.Cast(Of String))
@@ -54,10 +54,10 @@ Public Class MainTests
 
     <Fact>
     Public Sub Refresh_ReadsTheDatabaseAgain()
-        AddWebsite(db, "one")
+        Dim one = AddWebsite(db, "one")
         Using main = StartMain()
             AddWebsite(db, "two")
-            db.Update("Website_list", New Dictionary(Of String, String) From {{"Active", "0"}}, "Name='one'")
+            db.Update("Website_list", New Dictionary(Of String, String) From {{"Active", "0"}}, "ID=" & one)
             main.btnRefresh.PerformClick()
             Assert.Equal({"two"}, Listed(main))
         End Using

@@ -8,7 +8,7 @@ Public Class RemoteTests
     Private local As String = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "backups")
 
     ''' <summary>A web site folder on the local servers, with its row as the edit screen saves it</summary>
-    Private Function NewSite(ByVal name As String, ByVal protocol As clsWebsite.FTPprotocol, Optional ByVal dbPass As String = "webup-db") As String
+    Private Function NewSite(ByVal name As String, ByVal protocol As clsWebsite.FTPprotocol, Optional ByVal dbPass As String = "webup-db", Optional ByVal ftpPass As String = "webup-pass") As String
         Dim root = IO.Path.Combine(www, name)
         If IO.Directory.Exists(root) Then IO.Directory.Delete(root, True)
         IO.Directory.CreateDirectory(IO.Path.Combine(root, "docs", "old"))
@@ -20,9 +20,9 @@ Public Class RemoteTests
         Dim values As New Dictionary(Of String, String) From {
             {"Name", name}, {"URL", "127.0.0.1:8080/" & name}, {"Dest_path_online", "/backup"}, {"Dest_root_path", root},
             {"FTPS", CInt(protocol).ToString()}, {"FTP_host", "127.0.0.1"}, {"FTP_port", If(protocol = clsWebsite.FTPprotocol.SFTP, "2222", "21")},
-            {"FTP_user", "webup"}, {"FTP_pass", "webup-pass"}}
+            {"FTP_user", "webup"}, {"FTP_pass", ftpPass}}
         db.Insert("Website_list", values)
-        Dim id = db.ExecuteScalar("SELECT ID FROM Website_list WHERE Name='" & name & "'")
+        Dim id = db.ExecuteScalar("SELECT MAX(ID) FROM Website_list")
         db.Insert("FS_list", New Dictionary(Of String, String) From {{"Website_ID", id}, {"FS_path", "docs"}})
         db.Insert("DB_list", New Dictionary(Of String, String) From {
             {"Website_ID", id}, {"db_host", "localhost"}, {"db_user", "webup"}, {"db_pass", dbPass}, {"db_name", "webup_site"}, {"Active", "1"}})
@@ -64,8 +64,7 @@ Public Class RemoteTests
 
     <Fact>
     Public Sub Upload_WithAWrongPassword_SaysError()
-        NewSite("up", clsWebsite.FTPprotocol.FTP)
-        db.Update("Website_list", New Dictionary(Of String, String) From {{"FTP_pass", "wrong"}}, "Name='up'")
+        NewSite("up", clsWebsite.FTPprotocol.FTP, ftpPass:="wrong")
         Assert.Equal("Backup file creation error!", Upload("up"))
     End Sub
 

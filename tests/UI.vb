@@ -84,7 +84,7 @@ Friend Module UI
     Friend Function AddWebsite(ByVal db As clsSQLiteData, ByVal name As String, Optional ByVal url As String = "127.0.0.1", Optional ByVal active As String = "1", Optional ByVal groupID As String = "0") As String
         Dim values As New Dictionary(Of String, String) From {{"Name", name}, {"URL", url}, {"Active", active}, {"GroupID", groupID}}
         db.Insert("Website_list", values)
-        Return db.ExecuteScalar("SELECT ID FROM Website_list WHERE Name='" & name & "'")
+        Return db.ExecuteScalar("SELECT MAX(ID) FROM Website_list")
     End Function
 
     ''' <summary>Opens the edit screen as the main window's "edit list" does</summary>
