@@ -14,7 +14,15 @@ Friend Module UI
     ''' <summary>Starts with a new per-user database (the program creates it on its first start)</summary>
     Friend Function NewDatabase() As clsSQLiteData
         Dim dataFolder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "WeBup")
-        If IO.Directory.Exists(dataFolder) Then IO.Directory.Delete(dataFolder, True)
+        ' A checking thread of the last test's main window may still be writing to the error log
+        For attempt = 1 To 25
+            Try
+                If IO.Directory.Exists(dataFolder) Then IO.Directory.Delete(dataFolder, True)
+                Exit For
+            Catch ex As IO.IOException
+                Threading.Thread.Sleep(200)
+            End Try
+        Next
         Return New clsSQLiteData()
     End Function
 
