@@ -188,12 +188,12 @@ Public Class clsUser
             Dim request As WebRequest = WebRequest.Create("http://www.backup-service.example/webup/webup.php")
             request.Method = "POST"
 
-            Dim postData As String = "code=YOUR_API_CODE&post_type=update-user&firstname=" & _firstName & _
-                                    "&lastname=" & _lastName & "&company=" & _company & _
-                                    "&address=" & _address & "&postalcode=" & _postalCode & _
-                                    "&city=" & _city & _
-                                    "&country=" & _country & _
-                                    "&phone=" & _phone & "&email=" & _email & _
+            Dim postData As String = "code=YOUR_API_CODE&post_type=update-user&firstname=" & Uri.EscapeDataString(_firstName) & _
+                                    "&lastname=" & Uri.EscapeDataString(_lastName) & "&company=" & Uri.EscapeDataString(_company) & _
+                                    "&address=" & Uri.EscapeDataString(_address) & "&postalcode=" & Uri.EscapeDataString(_postalCode) & _
+                                    "&city=" & Uri.EscapeDataString(_city) & _
+                                    "&country=" & Uri.EscapeDataString(_country) & _
+                                    "&phone=" & Uri.EscapeDataString(_phone) & "&email=" & Uri.EscapeDataString(_email) & _
                                     "&user_id=" & m_UserID
 
             Dim byteArray As Byte() = Encoding.UTF8.GetBytes(postData)
@@ -208,6 +208,9 @@ Public Class clsUser
             Dim reader As New System.IO.StreamReader(dataStream)
             Dim responseFromServer As String = reader.ReadToEnd()
             Console.WriteLine(responseFromServer)
+            reader.Close()
+            dataStream.Close()
+            response.Close()
 
             If Not responseFromServer.Contains("error") Then
                 Return True
@@ -227,7 +230,7 @@ Public Class clsUser
 
             Dim postData As String = "code=YOUR_API_CODE&post_type=insert-log&user_id=" & m_UserID & _
                                     "&date=" & System.DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & _
-                                    "&websites=" & websites & _
+                                    "&websites=" & Uri.EscapeDataString(websites) & _
                                     "&action=" & action & _
                                     "&status=" & status
 

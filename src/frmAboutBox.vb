@@ -61,6 +61,8 @@ Public NotInheritable Class frmAboutBox
         ProgressBar1.Visible = False
         lblFileProgress.Visible = False
 
+        ' run the updater only when it was downloaded whole
+        If e.Error IsNot Nothing OrElse e.Cancelled Then Exit Sub
         Dim AutoUpdProcID As Integer = Shell(Application.StartupPath + "\AutoUpdate.exe", AppWinStyle.NormalFocus)
     End Sub
 
@@ -71,11 +73,11 @@ Public NotInheritable Class frmAboutBox
     Private Sub checkUpdateAvailable()
 
         Try
-            Dim myWebClient = New System.Net.WebClient()
-
-            Dim StreamRead As New System.IO.StreamReader(myWebClient.OpenRead("http://www.vendor-site.example/updates/webup/version.dat"))
-            Dim dataString = StreamRead.ReadToEnd
-            StreamRead.Close()
+            Dim dataString As String
+            Using myWebClient = New System.Net.WebClient(), _
+                  StreamRead As New System.IO.StreamReader(myWebClient.OpenRead("http://www.vendor-site.example/updates/webup/version.dat"))
+                dataString = StreamRead.ReadToEnd
+            End Using
 
             If dataString.Length > 0 Then
                 Dim remoteVersion As Version = Nothing

@@ -228,6 +228,7 @@ Public Class frmEdit
         txtFilesystemPath.Text = ""
     End Sub
     Private Sub btnDatabaseNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDatabaseNew.Click
+        If lstWebsites.SelectedItems.Count = 0 Then Exit Sub
         Dim sInput As String = InputBox("Enter name for your new database:", "New database")
         If sInput.Length > 0 Then
             'check if database already exist
@@ -254,6 +255,7 @@ Public Class frmEdit
         End If
     End Sub
     Private Sub btnFilesystemNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilesystemNew.Click
+        If lstWebsites.SelectedItems.Count = 0 Then Exit Sub
         Dim w As clsWebsite = alWebsiteList.Item(lstWebsites.SelectedIndex)
 
         Dim ftp As New frmSelectFTPfolder
@@ -279,6 +281,7 @@ Public Class frmEdit
         End If
     End Sub
     Private Sub AddNewFilesystem(ByVal sName As String, Optional bActive As Boolean = True)
+        If lstWebsites.SelectedItems.Count = 0 Then Exit Sub
         If sName.Length > 0 Then
             'check if path already exist
             If CDbl(db.ExecuteScalar("SELECT COUNT(*) FROM FS_list WHERE (Website_ID = " & websiteID & ") AND (FS_path='" & sName.Replace("'", "''") & "')")) = 0 Then
@@ -399,7 +402,7 @@ Public Class frmEdit
                 .DestRootPath = txtWebsiteOnlineRootPath.Text
                 .FTPS = CType(cboFTPprotocol.SelectedIndex, clsWebsite.FTPprotocol) 'FTPprotocol [FTP=0, FTPS=1, SFTP=2]
                 .FTPhost = txtWebsiteFTPhost.Text
-                .FTPport = CInt(txtWebsiteFTPport.Text)
+                .FTPport = Val(txtWebsiteFTPport.Text)
                 .FTPuser = txtWebsiteFTPuser.Text
                 .FTPpass = txtWebsiteFTPpass.Text
                 .Active = chkWebsiteActive.Checked
@@ -442,6 +445,7 @@ Public Class frmEdit
 
 
     Private Sub btnUpload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpload.Click
+        If lstWebsites.SelectedItems.Count = 0 Then Exit Sub
         Dim msgres As Integer = MsgBox("Upload new settings to selected web site now? ", MsgBoxStyle.OkCancel + vbQuestion + vbAbortRetryIgnore, "Upload settings")
         If msgres = MsgBoxResult.Yes Then
             Dim backupFile As String = My.Resources.backup_template_php
@@ -458,7 +462,7 @@ Public Class frmEdit
                 End If
             Next
             backupFile = backupFile.Replace("#backup_folder_paths_array#", "'" & strFolder.TrimEnd & "'")
-            backupFile = backupFile.Replace("#backup_destination_folder_path#", alWebsiteList.Item(lstWebsites.SelectedIndex).DestPathOnline.ToString.Remove(0, 1))
+            backupFile = backupFile.Replace("#backup_destination_folder_path#", alWebsiteList.Item(lstWebsites.SelectedIndex).DestPathOnline.ToString.TrimStart("/"c))
             backupFile = backupFile.Replace("#backup_file_zipped_path#", "backup_file")
 
             backupFile = backupFile.Replace("#backupdatabase#", alWebsiteList.Item(lstWebsites.SelectedIndex).BackupDB.ToString)
@@ -485,12 +489,12 @@ Public Class frmEdit
             strDBtable = strDBtable.TrimEnd
             strDBdrop = strDBdrop.TrimEnd
 
-            strDBhost = strDBhost.Replace(" ", ", ")
-            strDBuser = strDBuser.Replace(" ", ", ")
-            strDBpass = strDBpass.Replace(" ", ", ")
-            strDBname = strDBname.Replace(" ", ", ")
-            strDBtable = strDBtable.Replace(" ", ", ")
-            strDBdrop = strDBdrop.Replace(" ", ", ")
+            strDBhost = strDBhost.Replace("' '", "', '")
+            strDBuser = strDBuser.Replace("' '", "', '")
+            strDBpass = strDBpass.Replace("' '", "', '")
+            strDBname = strDBname.Replace("' '", "', '")
+            strDBtable = strDBtable.Replace("' '", "', '")
+            strDBdrop = strDBdrop.Replace("' '", "', '")
 
 
             backupFile = backupFile.Replace("#dbhost#", strDBhost)
@@ -542,11 +546,12 @@ Public Class frmEdit
                     Dim credentials As New NetworkCredential(ws.FTPuser, ws.FTPpass)
                     Dim clientCertificate As X509Certificate = Nothing
 
-                    Dim ftpsClient As New AlexPilotti.FTPS.Client.FTPSClient
+                    Using ftpsClient As New AlexPilotti.FTPS.Client.FTPSClient
 
-                    ftpsClient.Connect(ws.FTPhost, ws.FTPport, credentials, AlexPilotti.FTPS.Client.ESSLSupportMode.ClearText, AddressOf ValidateTestServerCertificate, clientCertificate, 0, 0, 0, 10000, False, AlexPilotti.FTPS.Client.EDataConnectionMode.Undefined)
+                    ftpsClient.Connect(ws.FTPhost, ws.FTPport, credentials, AlexPilotti.FTPS.Client.ESSLSupportMode.CredentialsRequested, AddressOf ValidateTestServerCertificate, clientCertificate, 0, 0, 0, 10000, False, AlexPilotti.FTPS.Client.EDataConnectionMode.Undefined)
                     ftpsClient.PutFile(LocalDataFilePath, ws.DestRootPath & "/backup.php")
                     ftpsClient.Close()
+                    End Using
                     File.Delete(LocalDataFilePath)
                     Return True
                 Catch ex As Exception
@@ -567,13 +572,14 @@ Public Class frmEdit
                         .GiveUpSecurityAndAcceptAnySshHostKey = True
                     End With
 
-                    Dim mySession = New WinSCP.Session
+                    Using mySession = New WinSCP.Session
                     mySession.Open(sessionOptions)
                     Dim transferOptions = New WinSCP.TransferOptions()
                     transferOptions.TransferMode = WinSCP.TransferMode.Binary
                     Dim transferResult = mySession.PutFiles(LocalDataFilePath, ws.DestRootPath & "/backup.php", False, transferOptions)
                     transferResult.Check()
                     mySession.Close()
+                    End Using
                     File.Delete(LocalDataFilePath)
                     Return True
                 Catch ex As Exception
@@ -589,8 +595,9 @@ Public Class frmEdit
             request.Method = WebRequestMethods.Ftp.GetFileSize
             request.UseBinary = True
 
-            Dim fileSize As Long = DirectCast(request.GetResponse(), FtpWebResponse).ContentLength
-            Return fileSize
+            Using response As FtpWebResponse = DirectCast(request.GetResponse(), FtpWebResponse)
+                Return response.ContentLength
+            End Using
 
         Catch ex As Exception
             Return 0
@@ -716,6 +723,7 @@ Public Class frmEdit
                     If sPass.Length = 0 Then
                         MsgBox("This is encrypted file!" & Chr(13) & Chr(10) & "Please try again with a valid password.", MsgBoxStyle.Information, "Password not correct.")
                         Me.Cursor = Cursors.Default
+                        zip.Dispose()
                         Exit Sub
                     Else
                         Try
@@ -724,6 +732,7 @@ Public Class frmEdit
                             MsgBox("Password didn't match!" & Chr(13) & Chr(10) & "Not imported!", MsgBoxStyle.Information, "Import data")
                             My.Computer.FileSystem.DeleteDirectory(strDefaultDataPath & "\data", FileIO.DeleteDirectoryOption.DeleteAllContents)
                             Me.Cursor = Cursors.Default
+                            zip.Dispose()
                             Exit Sub
                         End Try
 

@@ -13,7 +13,7 @@ Public Class frmMain
     Private db As clsSQLiteData
 
     ' private variables for threading
-    Private ithrCounter As Int16 ' counter
+    Private ithrCounter As Integer ' counter
     Private bCancel As Boolean ' cancellation 
 #End Region
 
@@ -303,8 +303,7 @@ Public Class frmMain
             request.ServerCertificateValidationCallback = AddressOf ValidateTestServerCertificate
 
             'post the request
-            Dim response As System.Net.WebResponse
-            response = request.GetResponse()
+            Using response As System.Net.WebResponse = request.GetResponse()
             ' load the result
             If CType(response, System.Net.HttpWebResponse).StatusCode = System.Net.HttpStatusCode.OK Then
                 ' evaluate the result
@@ -317,6 +316,7 @@ Public Class frmMain
                 End If
 
             End If
+            End Using
             Return False
 
         Catch ex As Exception
@@ -431,8 +431,8 @@ Public Class frmMain
                         Dim Cert As System.Security.Cryptography.X509Certificates.X509Certificate = Nothing
 
                         ' start connection
-                        Dim Client As New AlexPilotti.FTPS.Client.FTPSClient()
-                        Client.Connect(ws.FTPhost, ws.FTPport, cred, AlexPilotti.FTPS.Client.ESSLSupportMode.ClearText, _
+                        Using Client As New AlexPilotti.FTPS.Client.FTPSClient()
+                        Client.Connect(ws.FTPhost, ws.FTPport, cred, AlexPilotti.FTPS.Client.ESSLSupportMode.CredentialsRequested, _
                                        New System.Net.Security.RemoteCertificateValidationCallback( _
                                        AddressOf ValidateTestServerCertificate), Cert, 0, 0, 0, 10000, False, -1)
 
@@ -444,6 +444,7 @@ Public Class frmMain
 
                         ' disconnect
                         Client.Close()
+                        End Using
 
                     Case clsWebsite.FTPprotocol.SFTP
 
@@ -456,13 +457,14 @@ Public Class frmMain
                         sOptions.PortNumber = ws.FTPport
                         sOptions.GiveUpSecurityAndAcceptAnySshHostKey = True
                         ' connect to the server
-                        Dim session As WinSCP.Session = New WinSCP.Session
+                        Using session As WinSCP.Session = New WinSCP.Session
                         session.Open(sOptions)
 
                         ' start movement
-                        session.GetFiles(ws.DestRootPath & Src, localFile)
+                        session.GetFiles(ws.DestRootPath & Src, localFile).Check()
 
                         session.Close()
+                        End Using
 
                 End Select
 
@@ -516,8 +518,8 @@ Public Class frmMain
                     Dim Cert As System.Security.Cryptography.X509Certificates.X509Certificate = Nothing
 
                     ' start connection
-                    Dim Client As New AlexPilotti.FTPS.Client.FTPSClient()
-                    Client.Connect(ws.FTPhost, ws.FTPport, cred, AlexPilotti.FTPS.Client.ESSLSupportMode.ClearText, _
+                    Using Client As New AlexPilotti.FTPS.Client.FTPSClient()
+                    Client.Connect(ws.FTPhost, ws.FTPport, cred, AlexPilotti.FTPS.Client.ESSLSupportMode.CredentialsRequested, _
                                    New System.Net.Security.RemoteCertificateValidationCallback( _
                                    AddressOf ValidateTestServerCertificate), Cert, 0, 0, 0, 10000, False, -1)
 
@@ -531,6 +533,7 @@ Public Class frmMain
 
                     ' disconnect
                     Client.Close()
+                    End Using
 
 
 #End Region
@@ -547,7 +550,7 @@ Public Class frmMain
                     sOptions.PortNumber = ws.FTPport
                     sOptions.GiveUpSecurityAndAcceptAnySshHostKey = True
                     ' connect to the server
-                    Dim session As WinSCP.Session = New WinSCP.Session
+                    Using session As WinSCP.Session = New WinSCP.Session
                     session.Open(sOptions)
 
                     ' start movement
@@ -558,6 +561,7 @@ Public Class frmMain
 
                     ' disconnect
                     session.Close()
+                    End Using
 
 #End Region
             End Select
@@ -577,7 +581,7 @@ Public Class frmMain
         'do backup
         Try
             StatusUpdate("backup for " & ws.Name & " started.")
-            ithrCounter += 1 ' increase counter
+            Threading.Interlocked.Increment(ithrCounter) ' increase counter
 
             'check availability
             If BackupFileExist(ws) Then
@@ -592,7 +596,7 @@ Public Class frmMain
                 End If
             End If
 
-            ithrCounter -= 1 ' decrease counter
+            Threading.Interlocked.Decrement(ithrCounter) ' decrease counter
             StatusUpdate("backup for " & ws.Name & " ended.")
 
             If ithrCounter = 0 Then
@@ -602,6 +606,7 @@ Public Class frmMain
         Catch ex As Exception
             'log the error
             ExLogger("frmMain_DoBackup", Err, ex)
+            BrakeOperation()
         End Try
     End Sub
 
@@ -609,7 +614,7 @@ Public Class frmMain
         'do download
         Try
             StatusUpdate("download for " & ws.Name & " started.")
-            ithrCounter += 1 ' increase counter
+            Threading.Interlocked.Increment(ithrCounter) ' increase counter
 
              
             'check availability
@@ -627,7 +632,7 @@ Public Class frmMain
                 ' error file not found
             End If
 
-            ithrCounter -= 1 ' decrease counter
+            Threading.Interlocked.Decrement(ithrCounter) ' decrease counter
             StatusUpdate("download for " & ws.Name & " ended.")
 
             If ithrCounter = 0 Then
@@ -637,6 +642,7 @@ Public Class frmMain
         Catch ex As Exception
             'log the error
             ExLogger("frmMain_DoDownload", Err, ex)
+            BrakeOperation()
         End Try
     End Sub
 
@@ -644,7 +650,7 @@ Public Class frmMain
         'start backup AND download
         Try
             StatusUpdate("backup && download for " & ws.Name & " started.")
-            ithrCounter += 1 ' increase counter
+            Threading.Interlocked.Increment(ithrCounter) ' increase counter
 
            
             'check availability
@@ -661,6 +667,10 @@ Public Class frmMain
                         BrakeOperation()
                         Exit Sub
                     End If
+                Else
+                    ProgressUpdate(ws.Name, 2, "not done")
+                    BrakeOperation()
+                    Exit Sub
                 End If
 
             Else
@@ -668,7 +678,7 @@ Public Class frmMain
 
             End If
 
-            ithrCounter -= 1 ' decrease counter
+            Threading.Interlocked.Decrement(ithrCounter) ' decrease counter
             StatusUpdate("backup && download for " & ws.Name & " ended.")
             If ithrCounter = 0 Then
                 StatusImage(My.Resources.about)
@@ -678,6 +688,7 @@ Public Class frmMain
         Catch ex As Exception
             'log the error
             ExLogger("frmMain_DoBackupDownload", Err, ex)
+            BrakeOperation()
 
         End Try
 
@@ -1058,7 +1069,7 @@ Public Class frmMain
         ' brake due to cancel
 
         ' decrease counters
-        ithrCounter -= 1
+        Threading.Interlocked.Decrement(ithrCounter)
 
         If ithrCounter = 0 Then
             StatusUpdate("Operation canceled!")

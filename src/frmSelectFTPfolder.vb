@@ -216,7 +216,9 @@ Public Class frmSelectFTPfolder
             ' Get the folder listing
             ListRemoteDirectory(curDir)
         Catch ex As Exception
+            MsgBox(ex.Message)
             ExLogger("frmSelectFTPfolder_Load", Err, ex)
+            Me.Close()
         End Try
     End Sub
 

@@ -68,6 +68,20 @@ Public Class EditTests
     End Sub
 
     <Fact>
+    Public Sub EditWebsite_WithAnEmptyPort_KeepsTheOtherFields()
+        AddWebsite(db, "shop")
+        Using edit = StartEdit()
+            edit.txtWebsiteFTPport.Text = ""
+            edit.txtWebsiteURL.Text = "shop.example"
+            Raise(edit.txtWebsiteURL, "OnLeave", EventArgs.Empty)
+            edit.lstWebsites.ClearSelected()
+            edit.lstWebsites.SelectedIndex = 0
+            Assert.Equal("shop.example", edit.txtWebsiteURL.Text)
+        End Using
+        Assert.Equal("shop.example", db.ExecuteScalar("SELECT URL FROM Website_list"))
+    End Sub
+
+    <Fact>
     Public Sub DeleteWebsite_AfterYes_RemovesItsDatabasesAndFolders()
         Dim id = AddWebsite(db, "shop")
         db.Insert("DB_list", New Dictionary(Of String, String) From {{"Website_ID", id}, {"db_name", "shop"}})
@@ -124,6 +138,17 @@ Public Class EditTests
             Assert.Equal({"docs"}, Items(edit.lstFileSystem))
         End Using
         Assert.Equal("docs", db.ExecuteScalar("SELECT group_concat(FS_path) FROM FS_list"))
+    End Sub
+
+    <Fact>
+    Public Sub Folders_WithNoWebsite_AreNotAdded()
+        Using edit = StartEdit()
+            edit.btnFilesystemNew.PerformClick()
+            edit.txtFilesystemPath.Text = "public"
+            Raise(edit.txtFilesystemPath, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+            Assert.Empty(edit.lstFileSystem.Items)
+        End Using
+        Assert.Equal(0, Count("FS_list"))
     End Sub
 
     <Fact>

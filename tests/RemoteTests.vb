@@ -19,7 +19,7 @@ Public Class RemoteTests
         Process.Start("chmod", "-R 777 " & root).WaitForExit()
         Dim values As New Dictionary(Of String, String) From {
             {"Name", name}, {"URL", "127.0.0.1:8080/" & name}, {"Dest_path_online", "/backup"}, {"Dest_root_path", root},
-            {"FTPS", CInt(protocol).ToString()}, {"FTP_host", "127.0.0.1"}, {"FTP_port", If(protocol = clsWebsite.FTPprotocol.SFTP, "2222", "21")},
+            {"FTPS", CInt(protocol).ToString()}, {"FTP_host", "127.0.0.1"}, {"FTP_port", {"21", "2121", "2222"}(protocol)},
             {"FTP_user", "webup"}, {"FTP_pass", ftpPass}}
         db.Insert("Website_list", values)
         Dim id = db.ExecuteScalar("SELECT MAX(ID) FROM Website_list")
@@ -66,6 +66,14 @@ Public Class RemoteTests
     Public Sub Upload_WithAWrongPassword_SaysError()
         NewSite("up", clsWebsite.FTPprotocol.FTP, ftpPass:="wrong")
         Assert.Equal("Backup file creation error!", Upload("up"))
+    End Sub
+
+    <Fact>
+    Public Sub Upload_WithAnEmptyOnlineBackupPath_StillUploads()
+        Dim root = NewSite("up", clsWebsite.FTPprotocol.FTP)
+        db.Update("Website_list", New Dictionary(Of String, String) From {{"Dest_path_online", ""}}, "Name='up'")
+        Assert.Equal("Backup file creation succeed.", Upload("up"))
+        Assert.Contains("$destination = '';", IO.File.ReadAllText(IO.Path.Combine(root, "backup.php")))
     End Sub
 
     <Theory>
@@ -126,6 +134,16 @@ Public Class RemoteTests
     End Sub
 
     <Fact>
+    Public Sub DownloadOverSftp_OfAFileTheLoginMayNotRead_IsNotDone()
+        Dim root = NewSite("down", clsWebsite.FTPprotocol.SFTP)
+        Dim locked = IO.Path.Combine(root, "backup", "webup_site.sql")
+        IO.File.WriteAllText(locked, "sql")
+        Process.Start("chmod", "000 " & locked).WaitForExit()
+        db.Update("Settings", New Dictionary(Of String, String) From {{"local_backup_path", local}}, "id=1")
+        Assert.Equal({"not done"}, Run(Function(main) main.btnDownload, 3))
+    End Sub
+
+    <Fact>
     Public Sub Backup_ArchivesFoldersAndDumpsDatabases_WrongDatabasePasswordNotDone()
         Dim roots = {NewSite("shop", clsWebsite.FTPprotocol.FTP), NewSite("blog", clsWebsite.FTPprotocol.SFTP), NewSite("broken", clsWebsite.FTPprotocol.FTP, "wrong")}
         For Each name In {"shop", "blog", "broken"}
@@ -155,6 +173,18 @@ Public Class RemoteTests
         End Using
         Dim folder = IO.Path.Combine(local, "shop", Date.Now.ToString("yyyy-MM-dd"))
         Assert.Equal({"backup_file.zip", "webup_site.sql"}, IO.Directory.GetFiles(folder).Select(Function(f) IO.Path.GetFileName(f)).OrderBy(Function(n) n))
+    End Sub
+
+    <Fact>
+    Public Sub EachOperation_OnAnUnknownHost_GivesTheButtonsBack()
+        AddWebsite(db, "lost", "nosuchhost.invalid")
+        Using main = StartMain()
+            main.btnSelectAll.PerformClick()
+            For Each operation In {main.btnBackup, main.btnDownload, main.btnBackupDownload}
+                operation.PerformClick()
+                Assert.True(WaitFor(Function() main.btnExit.Visible AndAlso operation.Enabled), operation.Text)
+            Next
+        End Using
     End Sub
 
     <Fact>

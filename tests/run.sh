@@ -35,6 +35,9 @@ openssl req -x509 -newkey rsa:2048 -nodes -days 2 -subj /CN=127.0.0.1 -addext su
 service vsftpd stop >/dev/null 2>&1 # a packaged vsftpd on port 21 would stand in the way
 mkdir -p /var/run/vsftpd/empty
 vsftpd "$ROOT/tests/vsftpd.conf" -orsa_cert_file="$WORK/ftp.pem" -orsa_private_key_file="$WORK/ftp.key" & pids+=($!)
+# FTPS sites on port 2121, where TLS is required for the login and the data
+vsftpd "$ROOT/tests/vsftpd.conf" -orsa_cert_file="$WORK/ftp.pem" -orsa_private_key_file="$WORK/ftp.key" -olisten_port=2121 \
+    -oforce_local_logins_ssl=YES -oforce_local_data_ssl=YES -opasv_min_port=30101 -opasv_max_port=30200 & pids+=($!)
 mkdir -p /run/sshd && ssh-keygen -A >/dev/null
 /usr/sbin/sshd -D -f "$ROOT/tests/sshd_config" & pids+=($!)
 if ! mysqladmin ping >/dev/null 2>&1; then service mariadb start >/dev/null && MARIADB_STARTED=1; fi
