@@ -3,7 +3,7 @@ Imports System.Net
 Imports System.Security.Cryptography.X509Certificates
 Imports System.Reflection
 Imports System.Text
-Imports Utilities
+Imports Ionic
 
 Public Class frmEdit
 
@@ -715,9 +715,9 @@ Public Class frmEdit
         If dlg.ShowDialog = DialogResult.OK Then
             Dim sPass As String = InputBox("Type password for selected file." & Chr(13) & Chr(10) & "Leave blank for unsecured data.", "Type password")
             Me.Cursor = Cursors.WaitCursor
-            Dim zip As New Utilities.Zip.ZipFile(dlg.FileName)
+            Dim zip As New Ionic.Zip.ZipFile(dlg.FileName)
 
-            For Each ZipEntry As Utilities.Zip.ZipEntry In zip
+            For Each ZipEntry As Ionic.Zip.ZipEntry In zip
                 'When an entry uses encryption, the password must be supplied in order to unzip it:
                 If ZipEntry.UsesEncryption Then
                     If sPass.Length = 0 Then
