@@ -271,9 +271,9 @@ Public Class frmMain
     Private Shared Function ValidateTestServerCertificate(ByVal sender As Object, _
          ByVal certificate As System.Security.Cryptography.X509Certificates.X509Certificate, _
          ByVal chain As System.Security.Cryptography.X509Certificates.X509Chain, _
-         ByVal sslPolicyErrors__1 As System.Net.Security.SslPolicyErrors) As Boolean
+         ByVal sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
 
-        Return sslPolicyErrors__1 = System.Net.Security.SslPolicyErrors.None
+        Return sslPolicyErrors = System.Net.Security.SslPolicyErrors.None
     End Function
  
 

@@ -68,9 +68,9 @@ Public Class frmSelectFTPfolder
                     ' Add the directories
                     For Each currentItem As Utilities.FTP.FTPfileInfo In RemoteDir
                         If currentItem.FileType = Utilities.FTP.FTPfileInfo.DirectoryEntryTypes.Directory Then
-                            Dim newFolder_1 As ListViewItem
-                            newFolder_1 = lvwRemote.Items.Add(currentItem.Filename, Images.FOLDER)
-                            newFolder_1.SubItems.Add("")
+                            Dim newFolder As ListViewItem
+                            newFolder = lvwRemote.Items.Add(currentItem.Filename, Images.FOLDER)
+                            newFolder.SubItems.Add("")
                         End If
                     Next
 
@@ -78,9 +78,9 @@ Public Class frmSelectFTPfolder
                     For Each currentItem As Utilities.FTP.FTPfileInfo In RemoteDir
                         If currentItem.FileType = Utilities.FTP.FTPfileInfo.DirectoryEntryTypes.File Then
                             If currentItem.Size > 0 Then
-                                Dim newFolder_2 As ListViewItem
-                                newFolder_2 = lvwRemote.Items.Add(currentItem.Filename, Images.FILES)
-                                newFolder_2.SubItems.Add(Math.Round(currentItem.Size / 1024, 2))
+                                Dim newFile As ListViewItem
+                                newFile = lvwRemote.Items.Add(currentItem.Filename, Images.FILES)
+                                newFile.SubItems.Add(Math.Round(currentItem.Size / 1024, 2))
                             End If
                         End If
                     Next
@@ -95,14 +95,14 @@ Public Class frmSelectFTPfolder
                     ' Add the directories
                     For Each currentItem As DirectoryListItem In RemoteDirFTPS
                         If currentItem.IsDirectory Then
-                            Dim newFolder_4 As ListViewItem
-                            newFolder_4 = lvwRemote.Items.Add(currentItem.Name, Images.FOLDER)
-                            newFolder_4.SubItems.Add("")
+                            Dim newFolder As ListViewItem
+                            newFolder = lvwRemote.Items.Add(currentItem.Name, Images.FOLDER)
+                            newFolder.SubItems.Add("")
                         Else
                             If currentItem.Size > 0 Then
-                                Dim newFolder_5 As ListViewItem
-                                newFolder_5 = lvwRemote.Items.Add(currentItem.Name, Images.FILES)
-                                newFolder_5.SubItems.Add(Math.Round(currentItem.Size / 1024, 2))
+                                Dim newFile As ListViewItem
+                                newFile = lvwRemote.Items.Add(currentItem.Name, Images.FILES)
+                                newFile.SubItems.Add(Math.Round(currentItem.Size / 1024, 2))
                             End If
                         End If
                     Next
@@ -112,14 +112,14 @@ Public Class frmSelectFTPfolder
                     Dim directoryList As RemoteDirectoryInfo = sftpClient.ListDirectory(directory)
                     For Each currentItem As RemoteFileInfo In directoryList.Files
                         If currentItem.IsDirectory Then
-                            Dim newFolder_4 As ListViewItem
-                            newFolder_4 = lvwRemote.Items.Add(currentItem.Name, Images.FOLDER)
-                            newFolder_4.SubItems.Add("")
+                            Dim newFolder As ListViewItem
+                            newFolder = lvwRemote.Items.Add(currentItem.Name, Images.FOLDER)
+                            newFolder.SubItems.Add("")
                         Else
                             If currentItem.Length > 0 Then
-                                Dim newFolder_5 As ListViewItem
-                                newFolder_5 = lvwRemote.Items.Add(currentItem.Name, Images.FILES)
-                                newFolder_5.SubItems.Add(Math.Round(currentItem.Length / 1024, 2))
+                                Dim newFile As ListViewItem
+                                newFile = lvwRemote.Items.Add(currentItem.Name, Images.FILES)
+                                newFile.SubItems.Add(Math.Round(currentItem.Length / 1024, 2))
                             End If
                         End If
                     Next
@@ -248,9 +248,9 @@ Public Class frmSelectFTPfolder
         Me.Close()
     End Sub
 
-    Private Shared Function ValidateTestServerCertificate(sender As Object, certificate As X509Certificate, chain As X509Chain, sslPolicyErrors__1 As SslPolicyErrors) As Boolean
+    Private Shared Function ValidateTestServerCertificate(sender As Object, certificate As X509Certificate, chain As X509Chain, sslPolicyErrors As SslPolicyErrors) As Boolean
 
-        Return sslPolicyErrors__1 = SslPolicyErrors.None
+        Return sslPolicyErrors = SslPolicyErrors.None
     End Function
 
     Private WithEvents client As Utilities.FTP.FTPclient

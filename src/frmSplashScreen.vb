@@ -1,6 +1,6 @@
 Public NotInheritable Class frmSplashScreen
 
-    Private Sub SplashScreen1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmSplashScreen_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         '// Set the product name
         If My.Application.Info.Title <> "" Then
