@@ -209,7 +209,7 @@ Public Class frmEdit
                 db.Insert("Website_list", dic)
                 ReadDatabases(sInput)
             Else
-                MsgBox("Web site with that name already exists." & Chr(13) & Chr(10) & "Please choose another name.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "New web site")
+                MsgBox("Web site with that name already exists." & vbCrLf & "Please choose another name.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "New web site")
             End If
 
         End If
@@ -249,7 +249,7 @@ Public Class frmEdit
                     alWebsiteList.Item(lstWebsites.SelectedIndex).Database.Add(d)
                 End If
             Else
-                MsgBox("Database with that name already exists." & Chr(13) & Chr(10) & "Please choose another name.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "New database")
+                MsgBox("Database with that name already exists." & vbCrLf & "Please choose another name.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "New database")
             End If
 
         End If
@@ -296,7 +296,7 @@ Public Class frmEdit
                     alWebsiteList.Item(lstWebsites.SelectedIndex).FileSystem.Add(f)
                 End If
             Else
-                MsgBox("Path with that name already exists." & Chr(13) & Chr(10) & "Please choose another name.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "New filesystem")
+                MsgBox("Path with that name already exists." & vbCrLf & "Please choose another name.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "New filesystem")
             End If
 
         End If
@@ -304,7 +304,7 @@ Public Class frmEdit
 
     Private Sub btnWebsiteDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWebsiteDelete.Click
         If lstWebsites.SelectedItems.Count = 0 Then Exit Sub
-        Dim res As Integer = MsgBox("Are you sure to delete website: " & Chr(13) & Chr(10) & lstWebsites.SelectedItem.ToString, MsgBoxStyle.OkCancel + vbQuestion + vbAbortRetryIgnore, "Delete web site")
+        Dim res As Integer = MsgBox("Are you sure to delete website: " & vbCrLf & lstWebsites.SelectedItem.ToString, MsgBoxStyle.YesNoCancel + vbQuestion, "Delete web site")
         If res = MsgBoxResult.Yes Then
             db.Delete("FS_list", "Website_ID=" & websiteID)
             db.Delete("DB_list", "Website_ID=" & websiteID)
@@ -315,7 +315,7 @@ Public Class frmEdit
     Private Sub btnDatabaseDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDatabaseDelete.Click
         If lstDatabase.SelectedItems.Count = 0 Then Exit Sub
 
-        Dim res As Integer = MsgBox("Are you sure to delete database: " & Chr(13) & Chr(10) & lstDatabase.SelectedItem.ToString, MsgBoxStyle.OkCancel + vbQuestion + vbAbortRetryIgnore, "Delete database")
+        Dim res As Integer = MsgBox("Are you sure to delete database: " & vbCrLf & lstDatabase.SelectedItem.ToString, MsgBoxStyle.YesNoCancel + vbQuestion, "Delete database")
         If res = MsgBoxResult.Yes Then
             If db.Delete("DB_list", "Website_ID=" & websiteID & " AND db_name='" & lstDatabase.SelectedItem.ToString.Replace("'", "''") & "'") Then
                 'remove from the object
@@ -329,7 +329,7 @@ Public Class frmEdit
     End Sub
     Private Sub btnFilesystemDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilesystemDelete.Click
         If lstFileSystem.SelectedItems.Count = 0 Then Exit Sub
-        Dim res As Integer = MsgBox("Are you sure to delete selected filesystem(s)?", MsgBoxStyle.OkCancel + vbQuestion + vbAbortRetryIgnore, "Delete filesystem")
+        Dim res As Integer = MsgBox("Are you sure to delete selected filesystem(s)?", MsgBoxStyle.YesNoCancel + vbQuestion, "Delete filesystem")
         If res = MsgBoxResult.Yes Then
             Dim i As Short
             For i = CShort(lstFileSystem.SelectedItems.Count - 1) To 0 Step -1
@@ -446,7 +446,7 @@ Public Class frmEdit
 
     Private Sub btnUpload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpload.Click
         If lstWebsites.SelectedItems.Count = 0 Then Exit Sub
-        Dim msgres As Integer = MsgBox("Upload new settings to selected web site now? ", MsgBoxStyle.OkCancel + vbQuestion + vbAbortRetryIgnore, "Upload settings")
+        Dim msgres As Integer = MsgBox("Upload new settings to selected web site now? ", MsgBoxStyle.YesNoCancel + vbQuestion, "Upload settings")
         If msgres = MsgBoxResult.Yes Then
             Dim backupFile As String = My.Resources.backup_template_php
             backupFile = backupFile.Replace("#backupwebsite#", alWebsiteList.Item(lstWebsites.SelectedIndex).BackupFS.ToString)
@@ -638,7 +638,7 @@ Public Class frmEdit
                 db.Insert("[Group]", dic)
                 ReadGroups()
             Else
-                MsgBox("Group with that name already exists." & Chr(13) & Chr(10) & "Please choose another name.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "New web site group")
+                MsgBox("Group with that name already exists." & vbCrLf & "Please choose another name.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "New web site group")
             End If
 
         End If
@@ -646,7 +646,7 @@ Public Class frmEdit
 
     Private Sub btnGroupDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGroupDelete.Click
         If cboGroups.Text.Length = 0 Then Exit Sub
-        Dim res As Integer = MsgBox("Are you sure to delete group: " & Chr(13) & Chr(10) & cboGroups.Text, MsgBoxStyle.OkCancel + vbQuestion + vbAbortRetryIgnore, "Delete web site group")
+        Dim res As Integer = MsgBox("Are you sure to delete group: " & vbCrLf & cboGroups.Text, MsgBoxStyle.YesNoCancel + vbQuestion, "Delete web site group")
         If res = MsgBoxResult.Yes Then
             db.Delete("[Group]", "Name='" & cboGroups.Text.Replace("'", "''") & "'")
             ReadGroups()
@@ -666,7 +666,7 @@ Public Class frmEdit
     End Sub
 
     Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
-        Dim sPass As String = InputBox("Select password for your exported data." & Chr(13) & Chr(10) & "Leave blank for unsecured export.", "Select password")
+        Dim sPass As String = InputBox("Select password for your exported data." & vbCrLf & "Leave blank for unsecured export.", "Select password")
         Dim strDefaultDataPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\" & Assembly.GetExecutingAssembly().GetName().Name
         If System.IO.Directory.Exists(strDefaultDataPath & "\data") Then
             My.Computer.FileSystem.DeleteDirectory(strDefaultDataPath & "\data", FileIO.DeleteDirectoryOption.DeleteAllContents)
@@ -713,7 +713,7 @@ Public Class frmEdit
         dlg.InitialDirectory = strDefaultDataPath
         dlg.Title = "Select file to import:"
         If dlg.ShowDialog = DialogResult.OK Then
-            Dim sPass As String = InputBox("Type password for selected file." & Chr(13) & Chr(10) & "Leave blank for unsecured data.", "Type password")
+            Dim sPass As String = InputBox("Type password for selected file." & vbCrLf & "Leave blank for unsecured data.", "Type password")
             Me.Cursor = Cursors.WaitCursor
             Dim zip As New Ionic.Zip.ZipFile(dlg.FileName)
 
@@ -721,7 +721,7 @@ Public Class frmEdit
                 'When an entry uses encryption, the password must be supplied in order to unzip it:
                 If ZipEntry.UsesEncryption Then
                     If sPass.Length = 0 Then
-                        MsgBox("This is encrypted file!" & Chr(13) & Chr(10) & "Please try again with a valid password.", MsgBoxStyle.Information, "Password not correct.")
+                        MsgBox("This is encrypted file!" & vbCrLf & "Please try again with a valid password.", MsgBoxStyle.Information, "Password not correct.")
                         Me.Cursor = Cursors.Default
                         zip.Dispose()
                         Exit Sub
@@ -729,7 +729,7 @@ Public Class frmEdit
                         Try
                             ZipEntry.ExtractWithPassword(strDefaultDataPath, sPass)
                         Catch ex As Exception
-                            MsgBox("Password didn't match!" & Chr(13) & Chr(10) & "Not imported!", MsgBoxStyle.Information, "Import data")
+                            MsgBox("Password didn't match!" & vbCrLf & "Not imported!", MsgBoxStyle.Information, "Import data")
                             My.Computer.FileSystem.DeleteDirectory(strDefaultDataPath & "\data", FileIO.DeleteDirectoryOption.DeleteAllContents)
                             Me.Cursor = Cursors.Default
                             zip.Dispose()
@@ -761,7 +761,7 @@ Public Class frmEdit
 
     Private Sub btnDeleteAllWebsites_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteAllWebsites.Click
 
-        If MsgBox("Delete all web sites?" & Chr(13) & Chr(10) & "Make sure that you have backup for all your web sites settings!", MsgBoxStyle.OkCancel + vbAbortRetryIgnore + MsgBoxStyle.Critical, "Delete all your web sites") = MsgBoxResult.Yes Then
+        If MsgBox("Delete all web sites?" & vbCrLf & "Make sure that you have backup for all your web sites settings!", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Critical, "Delete all your web sites") = MsgBoxResult.Yes Then
             Me.Cursor = Cursors.WaitCursor
             If db.ClearTable("[Group]", False) AndAlso _
                db.ClearTable("Website_list", False) AndAlso _
