@@ -63,7 +63,7 @@ Public NotInheritable Class frmAboutBox
 
         ' run the updater only when it was downloaded whole
         If e.Error IsNot Nothing OrElse e.Cancelled Then Exit Sub
-        Dim AutoUpdProcID As Integer = Shell(Application.StartupPath + "\AutoUpdate.exe", AppWinStyle.NormalFocus)
+        Shell(Application.StartupPath + "\AutoUpdate.exe", AppWinStyle.NormalFocus)
     End Sub
 
     Private Sub btnSubscribe_Click(sender As Object, e As EventArgs)

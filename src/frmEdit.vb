@@ -34,7 +34,7 @@ Public Class frmEdit
     End Sub
     Private Sub ReadWeBupSettings()
         txtWebsiteLocalBackupPath.Text = WeBupSettings.DestPathLocal
-        cboLocalPathType.SelectedIndex = CShort(WeBupSettings.DestLocalType)
+        cboLocalPathType.SelectedIndex = WeBupSettings.DestLocalType
     End Sub
     Private Sub ReadDatabases(Optional selectWebsite As String = "")
         alWebsiteList.Clear()
@@ -43,27 +43,27 @@ Public Class frmEdit
         For Each row As DataRow In dt.Rows
             'start new web site
             Dim wb As New clsWebsite
-            wb.ID = CStr(row("ID"))
-            wb.Name = CStr(row("Name"))
+            wb.ID = row("ID")
+            wb.Name = row("Name")
             wb.URL = IIf(IsDBNull(row("URL")), "", row("URL"))
-            wb.BackupFS = CBool(row("Backup_FS"))
-            wb.BackupDB = CBool(row("Backup_DB"))
+            wb.BackupFS = row("Backup_FS")
+            wb.BackupDB = row("Backup_DB")
             wb.DestPathOnline = IIf(IsDBNull(row("Dest_path_online")), "", row("Dest_path_online"))
             wb.DestRootPath = IIf(IsDBNull(row("Dest_root_path")), "", row("Dest_root_path"))
-            wb.FTPS = CInt(row("FTPS")) 'FTPprotocol [FTP=0, FTPS=1, SFTP=2]
+            wb.FTPS = row("FTPS") 'FTPprotocol [FTP=0, FTPS=1, SFTP=2]
             wb.FTPhost = IIf(IsDBNull(row("FTP_host")), "", row("FTP_host"))
             wb.FTPport = IIf(IsDBNull(row("FTP_port")), "", row("FTP_port"))
             wb.FTPuser = IIf(IsDBNull(row("FTP_user")), "", row("FTP_user"))
             wb.FTPpass = IIf(IsDBNull(row("FTP_pass")), "", row("FTP_pass"))
-            wb.Active = CBool(row("Active"))
-            wb.GroupID = CStr(row("GroupName"))
+            wb.Active = row("Active")
+            wb.GroupID = row("GroupName")
             'start updating file system 
             Dim sqlf As String = "SELECT * FROM FS_list WHERE Website_ID=" & row("ID")
             Dim dtf As DataTable = db.GetDataTable(sqlf)
             For Each rowf As DataRow In dtf.Rows
                 Dim fs As New clsFileSystem
                 fs.FSpath = IIf(IsDBNull(rowf("FS_path")), "", rowf("FS_path"))
-                fs.Active = CBool(rowf("Active"))
+                fs.Active = rowf("Active")
                 wb.FileSystem.Add(fs)
             Next
 
@@ -77,8 +77,8 @@ Public Class frmEdit
                 dbc.DBpass = IIf(IsDBNull(rowd("db_pass")), "", rowd("db_pass"))
                 dbc.DBname = IIf(IsDBNull(rowd("db_name")), "", rowd("db_name"))
                 dbc.DBtables = IIf(IsDBNull(rowd("db_tables")), "", rowd("db_tables"))
-                dbc.DBtabledrop = CBool(rowd("db_tabledrop"))
-                dbc.Active = CBool(rowd("Active"))
+                dbc.DBtabledrop = rowd("db_tabledrop")
+                dbc.Active = rowd("Active")
                 wb.Database.Add(dbc)
             Next
             'add new web site in list
@@ -123,7 +123,7 @@ Public Class frmEdit
                     chkWebsiteBackupDB.Checked = w.BackupDB
                     txtWebsiteOnlineRootPath.Text = w.DestRootPath
                     txtWebsiteOnlineBackupPath.Text = w.DestPathOnline
-                    cboFTPprotocol.SelectedIndex = CInt(w.FTPS)
+                    cboFTPprotocol.SelectedIndex = w.FTPS
                     txtWebsiteFTPhost.Text = w.FTPhost
                     txtWebsiteFTPport.Text = w.FTPport
                     txtWebsiteFTPuser.Text = w.FTPuser
@@ -140,8 +140,8 @@ Public Class frmEdit
                     For Each f As clsFileSystem In w.FileSystem
                         lstFileSystem.Items.Add(f.FSpath)
                     Next
-                    websiteID = CShort(w.ID)
-                    lblWebsiteID.Text = CStr(websiteID)
+                    websiteID = w.ID
+                    lblWebsiteID.Text = websiteID
                     Exit For
                 End If
             Catch ex As Exception
@@ -203,7 +203,7 @@ Public Class frmEdit
         Dim sInput As String = InputBox("Enter name for your new web site:", "New web site")
         If sInput.Length > 0 Then
             'check if web-site already exist
-            If CDbl(db.ExecuteScalar("SELECT COUNT(*) FROM Website_list WHERE Name='" & sInput.Replace("'", "''") & "'")) = 0 Then
+            If db.ExecuteScalar("SELECT COUNT(*) FROM Website_list WHERE Name='" & sInput.Replace("'", "''") & "'") = 0 Then
                 Dim dic As New Dictionary(Of String, String)
                 dic.Add("Name", sInput)
                 db.Insert("Website_list", dic)
@@ -232,9 +232,9 @@ Public Class frmEdit
         Dim sInput As String = InputBox("Enter name for your new database:", "New database")
         If sInput.Length > 0 Then
             'check if database already exist
-            If CDbl(db.ExecuteScalar("SELECT COUNT(*) FROM DB_list WHERE (Website_ID = " & websiteID & ") AND (db_name = '" & sInput.Replace("'", "''") & "')")) = 0 Then
+            If db.ExecuteScalar("SELECT COUNT(*) FROM DB_list WHERE (Website_ID = " & websiteID & ") AND (db_name = '" & sInput.Replace("'", "''") & "')") = 0 Then
                 Dim dic As New Dictionary(Of String, String)
-                dic.Add("Website_ID", CStr(websiteID))
+                dic.Add("Website_ID", websiteID)
                 dic.Add("db_name", sInput)
                 If db.Insert("DB_list", dic) Then
                     lstDatabase.Items.Add(sInput)
@@ -284,9 +284,9 @@ Public Class frmEdit
         If lstWebsites.SelectedItems.Count = 0 Then Exit Sub
         If sName.Length > 0 Then
             'check if path already exist
-            If CDbl(db.ExecuteScalar("SELECT COUNT(*) FROM FS_list WHERE (Website_ID = " & websiteID & ") AND (FS_path='" & sName.Replace("'", "''") & "')")) = 0 Then
+            If db.ExecuteScalar("SELECT COUNT(*) FROM FS_list WHERE (Website_ID = " & websiteID & ") AND (FS_path='" & sName.Replace("'", "''") & "')") = 0 Then
                 Dim dic As New Dictionary(Of String, String)
-                dic.Add("Website_ID", CStr(websiteID))
+                dic.Add("Website_ID", websiteID)
                 dic.Add("FS_path", sName)
                 If db.Insert("FS_list", dic) Then
                     lstFileSystem.Items.Add(sName)
@@ -332,7 +332,7 @@ Public Class frmEdit
         Dim res As Integer = MsgBox("Are you sure to delete selected filesystem(s)?", MsgBoxStyle.YesNoCancel + vbQuestion, "Delete filesystem")
         If res = MsgBoxResult.Yes Then
             Dim i As Short
-            For i = CShort(lstFileSystem.SelectedItems.Count - 1) To 0 Step -1
+            For i = lstFileSystem.SelectedItems.Count - 1 To 0 Step -1
                 If db.Delete("FS_list", "Website_ID=" & websiteID & " AND fs_path='" & CStr(lstFileSystem.SelectedItems(i)).Replace("'", "''") & "'") Then
                     alWebsiteList.Item(lstWebsites.SelectedIndex).FileSystem.RemoveAt(lstFileSystem.SelectedIndices(i))
                     lstFileSystem.Items.Remove(lstFileSystem.SelectedItems(i))
@@ -348,8 +348,8 @@ Public Class frmEdit
         dic.Add("db_pass", txtDBpass.Text)
         dic.Add("db_name", txtDBname.Text)
         dic.Add("db_tables", txtDBtables.Text)
-        dic.Add("db_tabledrop", CStr(IIf(chkDatabaseDropTables.Checked, "1", "0")))
-        dic.Add("Active", CStr(IIf(chkDatabaseActive.Checked, "1", "0")))
+        dic.Add("db_tabledrop", IIf(chkDatabaseDropTables.Checked, "1", "0"))
+        dic.Add("Active", IIf(chkDatabaseActive.Checked, "1", "0"))
         If db.Update("DB_list", dic, "Website_ID=" & websiteID & " AND db_name='" & lstDatabase.SelectedItem.ToString.Replace("'", "''") & "'") Then
             Dim d As clsDatabase = alWebsiteList.Item(lstWebsites.SelectedIndex).Database(lstDatabase.SelectedIndex)
             d.DBhost = txtDBhost.Text
@@ -367,7 +367,7 @@ Public Class frmEdit
         If lstFileSystem.SelectedItems.Count = 0 Then Exit Sub
         Dim dic As New Dictionary(Of String, String)
         dic.Add("FS_path", txtFilesystemPath.Text)
-        dic.Add("Active", CStr(IIf(chkFilesystemActive.Checked, "1", "0")))
+        dic.Add("Active", IIf(chkFilesystemActive.Checked, "1", "0"))
         If db.Update("FS_list", dic, "Website_ID=" & websiteID & " AND FS_path='" & lstFileSystem.SelectedItem.ToString.Replace("'", "''") & "'") Then
             Dim f As clsFileSystem = alWebsiteList.Item(lstWebsites.SelectedIndex).Filesystem(lstFileSystem.SelectedIndex)
             f.FSpath = txtFilesystemPath.Text
@@ -380,8 +380,8 @@ Public Class frmEdit
         Dim dic As New Dictionary(Of String, String)
         dic.Add("Name", txtWebsiteName.Text)
         dic.Add("URL", txtWebsiteURL.Text)
-        dic.Add("Backup_FS", CStr(IIf(chkWebsiteBackupFS.Checked, "1", "0")))
-        dic.Add("Backup_DB", CStr(IIf(chkWebsiteBackupDB.Checked, "1", "0")))
+        dic.Add("Backup_FS", IIf(chkWebsiteBackupFS.Checked, "1", "0"))
+        dic.Add("Backup_DB", IIf(chkWebsiteBackupDB.Checked, "1", "0"))
         dic.Add("Dest_path_online", txtWebsiteOnlineBackupPath.Text)
         dic.Add("Dest_path_local", txtWebsiteLocalBackupPath.Text)
         dic.Add("Dest_root_path", txtWebsiteOnlineRootPath.Text)
@@ -390,7 +390,7 @@ Public Class frmEdit
         dic.Add("FTP_port", txtWebsiteFTPport.Text)
         dic.Add("FTP_user", txtWebsiteFTPuser.Text)
         dic.Add("FTP_pass", txtWebsiteFTPpass.Text)
-        dic.Add("Active", CStr(IIf(chkWebsiteActive.Checked, "1", "0")))
+        dic.Add("Active", IIf(chkWebsiteActive.Checked, "1", "0"))
         dic.Add("GroupID", fGroupID(cboWebsiteGroup.Text))
         If db.Update("Website_list", dic, "ID=" & websiteID) Then
             With CType(alWebsiteList.Item(lstWebsites.SelectedIndex), clsWebsite)
@@ -400,7 +400,7 @@ Public Class frmEdit
                 .BackupDB = chkWebsiteBackupDB.Checked
                 .DestPathOnline = txtWebsiteOnlineBackupPath.Text
                 .DestRootPath = txtWebsiteOnlineRootPath.Text
-                .FTPS = CType(cboFTPprotocol.SelectedIndex, clsWebsite.FTPprotocol) 'FTPprotocol [FTP=0, FTPS=1, SFTP=2]
+                .FTPS = cboFTPprotocol.SelectedIndex 'FTPprotocol [FTP=0, FTPS=1, SFTP=2]
                 .FTPhost = txtWebsiteFTPhost.Text
                 .FTPport = Val(txtWebsiteFTPport.Text)
                 .FTPuser = txtWebsiteFTPuser.Text
@@ -613,7 +613,7 @@ Public Class frmEdit
     End Sub
 
     Private Sub ReadGroups()
-        Dim oldIndex As Short = CShort(cboWebsiteGroup.SelectedIndex)
+        Dim oldIndex As Short = cboWebsiteGroup.SelectedIndex
         cboGroups.Items.Clear()
         cboWebsiteGroup.Items.Clear()
         Dim dt As DataTable = db.GetDataTable("SELECT Name FROM [Group]")
@@ -632,7 +632,7 @@ Public Class frmEdit
         Dim sInput As String = InputBox("Enter name for your new group:", "New web site group")
         If sInput.Length > 0 Then
             'check if group already exist
-            If CDbl(db.ExecuteScalar("SELECT COUNT(*) FROM [Group] WHERE Name='" & sInput.Replace("'", "''") & "'")) = 0 Then
+            If db.ExecuteScalar("SELECT COUNT(*) FROM [Group] WHERE Name='" & sInput.Replace("'", "''") & "'") = 0 Then
                 Dim dic As New Dictionary(Of String, String)
                 dic.Add("Name", sInput)
                 db.Insert("[Group]", dic)
@@ -791,7 +791,7 @@ Public Class frmEdit
     End Sub
 
     Private Sub cboLocalPathType_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboLocalPathType.SelectionChangeCommitted
-        WeBupSettings.DestLocalType = CShort(cboLocalPathType.SelectedIndex)
+        WeBupSettings.DestLocalType = cboLocalPathType.SelectedIndex
     End Sub
     Private selectWebsite As String
 
