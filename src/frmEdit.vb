@@ -548,9 +548,9 @@ Public Class frmEdit
 
                     Using ftpsClient As New AlexPilotti.FTPS.Client.FTPSClient
 
-                    ftpsClient.Connect(ws.FTPhost, ws.FTPport, credentials, AlexPilotti.FTPS.Client.ESSLSupportMode.CredentialsRequested, AddressOf ValidateTestServerCertificate, clientCertificate, 0, 0, 0, 10000, False, AlexPilotti.FTPS.Client.EDataConnectionMode.Undefined)
-                    ftpsClient.PutFile(LocalDataFilePath, ws.DestRootPath & "/backup.php")
-                    ftpsClient.Close()
+                        ftpsClient.Connect(ws.FTPhost, ws.FTPport, credentials, AlexPilotti.FTPS.Client.ESSLSupportMode.CredentialsRequested, AddressOf ValidateTestServerCertificate, clientCertificate, 0, 0, 0, 10000, False, AlexPilotti.FTPS.Client.EDataConnectionMode.Undefined)
+                        ftpsClient.PutFile(LocalDataFilePath, ws.DestRootPath & "/backup.php")
+                        ftpsClient.Close()
                     End Using
                     File.Delete(LocalDataFilePath)
                     Return True
@@ -573,12 +573,12 @@ Public Class frmEdit
                     End With
 
                     Using mySession = New WinSCP.Session
-                    mySession.Open(sessionOptions)
-                    Dim transferOptions = New WinSCP.TransferOptions()
-                    transferOptions.TransferMode = WinSCP.TransferMode.Binary
-                    Dim transferResult = mySession.PutFiles(LocalDataFilePath, ws.DestRootPath & "/backup.php", False, transferOptions)
-                    transferResult.Check()
-                    mySession.Close()
+                        mySession.Open(sessionOptions)
+                        Dim transferOptions = New WinSCP.TransferOptions()
+                        transferOptions.TransferMode = WinSCP.TransferMode.Binary
+                        Dim transferResult = mySession.PutFiles(LocalDataFilePath, ws.DestRootPath & "/backup.php", False, transferOptions)
+                        transferResult.Check()
+                        mySession.Close()
                     End Using
                     File.Delete(LocalDataFilePath)
                     Return True

@@ -304,18 +304,18 @@ Public Class frmMain
 
             'post the request
             Using response As System.Net.WebResponse = request.GetResponse()
-            ' load the result
-            If CType(response, System.Net.HttpWebResponse).StatusCode = System.Net.HttpStatusCode.OK Then
-                ' evaluate the result
-                Dim sr As System.IO.StreamReader
-                sr = New System.IO.StreamReader(response.GetResponseStream())
-                If sr.ReadToEnd.Contains("RESULT:ERROR") Then
-                    Return False
-                Else
-                    Return True
-                End If
+                ' load the result
+                If CType(response, System.Net.HttpWebResponse).StatusCode = System.Net.HttpStatusCode.OK Then
+                    ' evaluate the result
+                    Dim sr As System.IO.StreamReader
+                    sr = New System.IO.StreamReader(response.GetResponseStream())
+                    If sr.ReadToEnd.Contains("RESULT:ERROR") Then
+                        Return False
+                    Else
+                        Return True
+                    End If
 
-            End If
+                End If
             End Using
             Return False
 
@@ -432,18 +432,18 @@ Public Class frmMain
 
                         ' start connection
                         Using Client As New AlexPilotti.FTPS.Client.FTPSClient()
-                        Client.Connect(ws.FTPhost, ws.FTPport, cred, AlexPilotti.FTPS.Client.ESSLSupportMode.CredentialsRequested, _
-                                       New System.Net.Security.RemoteCertificateValidationCallback( _
-                                       AddressOf ValidateTestServerCertificate), Cert, 0, 0, 0, 10000, False, -1)
+                            Client.Connect(ws.FTPhost, ws.FTPport, cred, AlexPilotti.FTPS.Client.ESSLSupportMode.CredentialsRequested, _
+                                           New System.Net.Security.RemoteCertificateValidationCallback( _
+                                           AddressOf ValidateTestServerCertificate), Cert, 0, 0, 0, 10000, False, -1)
 
-                        ' set working directory
-                        Client.SetCurrentDirectory(ws.DestRootPath & ws.DestPathOnline)
+                            ' set working directory
+                            Client.SetCurrentDirectory(ws.DestRootPath & ws.DestPathOnline)
 
-                        ' start movement
-                        Client.GetFile(IO.Path.GetFileName(Src), localFile)
+                            ' start movement
+                            Client.GetFile(IO.Path.GetFileName(Src), localFile)
 
-                        ' disconnect
-                        Client.Close()
+                            ' disconnect
+                            Client.Close()
                         End Using
 
                     Case clsWebsite.FTPprotocol.SFTP
@@ -458,12 +458,12 @@ Public Class frmMain
                         sOptions.GiveUpSecurityAndAcceptAnySshHostKey = True
                         ' connect to the server
                         Using session As WinSCP.Session = New WinSCP.Session
-                        session.Open(sOptions)
+                            session.Open(sOptions)
 
-                        ' start movement
-                        session.GetFiles(ws.DestRootPath & Src, localFile).Check()
+                            ' start movement
+                            session.GetFiles(ws.DestRootPath & Src, localFile).Check()
 
-                        session.Close()
+                            session.Close()
                         End Using
 
                 End Select
@@ -519,20 +519,20 @@ Public Class frmMain
 
                     ' start connection
                     Using Client As New AlexPilotti.FTPS.Client.FTPSClient()
-                    Client.Connect(ws.FTPhost, ws.FTPport, cred, AlexPilotti.FTPS.Client.ESSLSupportMode.CredentialsRequested, _
-                                   New System.Net.Security.RemoteCertificateValidationCallback( _
-                                   AddressOf ValidateTestServerCertificate), Cert, 0, 0, 0, 10000, False, -1)
+                        Client.Connect(ws.FTPhost, ws.FTPport, cred, AlexPilotti.FTPS.Client.ESSLSupportMode.CredentialsRequested, _
+                                       New System.Net.Security.RemoteCertificateValidationCallback( _
+                                       AddressOf ValidateTestServerCertificate), Cert, 0, 0, 0, 10000, False, -1)
 
-                    ' set working directory
-                    Client.SetCurrentDirectory(ws.DestRootPath & ws.DestPathOnline)
+                        ' set working directory
+                        Client.SetCurrentDirectory(ws.DestRootPath & ws.DestPathOnline)
 
-                    ' start movement
-                    For Each Item In Client.GetDirectoryList()
-                        ReadFTPfolder &= Item.Name & vbCrLf
-                    Next
+                        ' start movement
+                        For Each Item In Client.GetDirectoryList()
+                            ReadFTPfolder &= Item.Name & vbCrLf
+                        Next
 
-                    ' disconnect
-                    Client.Close()
+                        ' disconnect
+                        Client.Close()
                     End Using
 
 
@@ -551,16 +551,16 @@ Public Class frmMain
                     sOptions.GiveUpSecurityAndAcceptAnySshHostKey = True
                     ' connect to the server
                     Using session As WinSCP.Session = New WinSCP.Session
-                    session.Open(sOptions)
+                        session.Open(sOptions)
 
-                    ' start movement
-                    Dim directory As WinSCP.RemoteDirectoryInfo = session.ListDirectory(ws.DestRootPath & ws.DestPathOnline)
-                    For Each oItem As WinSCP.RemoteFileInfo In directory.Files
-                        ReadFTPfolder &= oItem.Name & vbCrLf
-                    Next
+                        ' start movement
+                        Dim directory As WinSCP.RemoteDirectoryInfo = session.ListDirectory(ws.DestRootPath & ws.DestPathOnline)
+                        For Each oItem As WinSCP.RemoteFileInfo In directory.Files
+                            ReadFTPfolder &= oItem.Name & vbCrLf
+                        Next
 
-                    ' disconnect
-                    session.Close()
+                        ' disconnect
+                        session.Close()
                     End Using
 
 #End Region
