@@ -1,6 +1,6 @@
 Imports WeBup
 
-''' <summary>Job 10: the About box against the stand-in update site (stubs/site)</summary>
+''' <summary>The About box against the stand-in update site (stubs/site)</summary>
 Public Class AboutTests
 
     Private versionFile As String = IO.Path.Combine(Environment.GetEnvironmentVariable("WEBUP_SITE"), "updates", "webup", "version.dat")

@@ -1,6 +1,6 @@
 Imports WeBup
 
-''' <summary>Jobs 11 to 17, 19 and 21 to 23: the edit screen and the local database</summary>
+''' <summary>The edit screen and the local database</summary>
 Public Class EditTests
 
     Private db As clsSQLiteData = NewDatabase()

@@ -1,6 +1,6 @@
 Imports WeBup
 
-''' <summary>Jobs 1 to 4 and 9: the main window</summary>
+''' <summary>The main window</summary>
 Public Class MainTests
 
     Private db As clsSQLiteData = NewDatabase()

@@ -1,6 +1,6 @@
 Imports WeBup
 
-''' <summary>Jobs 5 to 8, 16 (browse), 18 and 20: the web sites' servers over FTP, FTPS and SFTP, and the backup script</summary>
+''' <summary>Backup, download, cancel, the folder browser and the backup script's upload, against the web sites' servers over FTP, FTPS and SFTP</summary>
 Public Class RemoteTests
 
     Private db As clsSQLiteData = NewDatabase()
