@@ -547,7 +547,6 @@ Public Class frmMain
                     sOptions.PortNumber = ws.FTPport
                     sOptions.UserName = ws.FTPuser
                     sOptions.Password = ws.FTPpass
-                    sOptions.PortNumber = ws.FTPport
                     sOptions.GiveUpSecurityAndAcceptAnySshHostKey = True
                     ' connect to the server
                     Using session As WinSCP.Session = New WinSCP.Session
