@@ -607,6 +607,7 @@ Public Class frmEdit
     Private Sub txtFilesystemPath_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFilesystemPath.KeyUp
         If e.KeyCode = Windows.Forms.Keys.Enter Then
             AddNewFilesystem(txtFilesystemPath.Text, chkFilesystemActive.Checked)
+            lstFileSystem.ClearSelected()
             txtFilesystemPath.Text = ""
         End If
 

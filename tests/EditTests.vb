@@ -132,12 +132,17 @@ Public Class EditTests
             edit.lstFileSystem.SelectedIndex = 1
             edit.txtFilesystemPath.Text = "pictures"
             Raise(edit.txtFilesystemPath, "OnLeave", EventArgs.Empty)
+            edit.txtFilesystemPath.Text = "newdir"
+            Raise(edit.txtFilesystemPath, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+            Raise(edit.txtFilesystemPath, "OnLeave", EventArgs.Empty)
+            Assert.Equal({"public", "pictures", "docs", "newdir"}, Items(edit.lstFileSystem))
+            edit.lstFileSystem.SetSelected(1, True)
             edit.lstFileSystem.SetSelected(0, True)
             Answer("Yes")
             edit.btnFilesystemDelete.PerformClick()
-            Assert.Equal({"docs"}, Items(edit.lstFileSystem))
+            Assert.Equal({"docs", "newdir"}, Items(edit.lstFileSystem))
         End Using
-        Assert.Equal("docs", db.ExecuteScalar("SELECT group_concat(FS_path) FROM FS_list"))
+        Assert.Equal("docs,newdir", db.ExecuteScalar("SELECT group_concat(FS_path) FROM FS_list"))
     End Sub
 
     <Fact>
